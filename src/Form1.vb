@@ -64,9 +64,9 @@ Partial Public Class Form1
     Friend WithEvents ToolStripStatusLabel10 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
 
-    Public tw As TwitterVB2.TwitterAPI
-    Dim consumer As String
-    Dim consumersecret As String
+    Public tw As New TwitterVB2.TwitterAPI
+    Dim consumer As String = My.Settings.ConsumerKey
+    Dim consumersecret As String = My.Settings.ConsumerSecret
     Dim oWrite As StreamWriter
 
     ''' <summary>
