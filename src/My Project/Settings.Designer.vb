@@ -30,14 +30,14 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("TwitterProjectConsumerKey")>
         Public ReadOnly Property ConsumerKey() As String
             Get
                 Return CType(Me("ConsumerKey"), String)
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("TwitterProjectConsumerSecret")>
         Public ReadOnly Property ConsumerSecret() As String
             Get
                 Return CType(Me("ConsumerSecret"), String)
