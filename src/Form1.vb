@@ -316,4 +316,39 @@ Partial Public Class Form1
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Looks up the picture of the author chosen in ComboBox1 off the UI thread. The name is read on the
+    ''' UI thread, and the controls are set in RunWorkerCompleted.
+    ''' </summary>
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+        Dim name As String = Invoke(Function() ComboBox1.Text)
+        e.Result = {name, tw.ShowUser(name).ProfileImageUrl}
+    End Sub
+
+    ''' <summary>
+    ''' Shows the author's picture and keeps the author's name in TextBox3, which the selection handler
+    ''' compares against and the quote reads. A failed lookup changes nothing.
+    ''' </summary>
+    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error Is Nothing Then
+            PictureBox2.ImageLocation = e.Result(1)
+            TextBox3.Text = e.Result(0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The same for the sender chosen in ComboBox2 in the messages view: PictureBox3 and TextBox5.
+    ''' </summary>
+    Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
+        Dim name As String = Invoke(Function() ComboBox2.Text)
+        e.Result = {name, tw.ShowUser(name).ProfileImageUrl}
+    End Sub
+
+    Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted
+        If e.Error Is Nothing Then
+            PictureBox3.ImageLocation = e.Result(1)
+            TextBox5.Text = e.Result(0)
+        End If
+    End Sub
 End Class

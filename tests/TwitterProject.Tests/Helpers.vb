@@ -164,3 +164,19 @@ Public Class TestStore
         Program.Forms.Form2.Button1.PerformClick()
     End Sub
 End Class
+
+''' <summary>What a user's clicks, keys and selections do, through the controls' own events.</summary>
+Public Module Act
+    ''' <summary>Raises an event of a control through its protected On... method, as the user's action would.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
+    End Sub
+
+    Public Function Ids(ByVal list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(r) r.SubItems(3).Text).ToArray()
+    End Function
+
+    Public Sub Pick(ByVal list As ListView, ByVal id As String)
+        list.Items.Cast(Of ListViewItem)().First(Function(r) r.SubItems(3).Text = id).Selected = True
+    End Sub
+End Module
