@@ -267,12 +267,12 @@ Partial Public Class Form1
     ''' Followers and following share one view at a time. Disposing the other form closes it, and it
     ''' is created anew on its next Show.
     ''' </summary>
-    Private Sub FollowersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FollowersToolStripMenuItem.Click
+    Private Sub FollowersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FollowersToolStripMenuItem.Click, FollowersToolStripMenuItem1.Click
         Form5.Dispose()
         Form4.Show()
     End Sub
 
-    Private Sub FollowingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FollowingToolStripMenuItem.Click
+    Private Sub FollowingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FollowingToolStripMenuItem.Click, FollowingToolStripMenuItem1.Click
         Form4.Dispose()
         Form5.Show()
     End Sub

@@ -351,4 +351,28 @@ Partial Public Class Form1
             TextBox5.Text = e.Result(0)
         End If
     End Sub
+
+    Private Sub SelectAllToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllToolStripMenuItem2.Click
+        TextBox2.SelectAll()
+    End Sub
+
+    Private Sub SelectAllToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectAllToolStripMenuItem3.Click
+        TextBox4.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' Asks for a link, has the link-shortening service at My.Settings.ShortenerUrl shorten it and puts
+    ''' the short link into TextBox2 where the caret stands. An empty answer does nothing.
+    ''' </summary>
+    Private Sub ShortenALinkToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShortenALinkToolStripMenuItem.Click
+        Dim link As String = InputBox("Link to shorten:", "TwitterProject - Shorten a Link")
+        If link = "" Then Exit Sub
+        Try
+            Using client As New System.Net.WebClient()
+                TextBox2.SelectedText = client.DownloadString(My.Settings.ShortenerUrl & Uri.EscapeDataString(link))
+            End Using
+        Catch ex As Exception
+            MsgBox("Unable to shorten the link.")
+        End Try
+    End Sub
 End Class

@@ -43,6 +43,13 @@ Namespace My
                 Return CType(Me("ConsumerSecret"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8085/?url=")>
+        Public ReadOnly Property ShortenerUrl() As String
+            Get
+                Return CType(Me("ShortenerUrl"), String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>

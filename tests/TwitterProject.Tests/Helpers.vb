@@ -70,6 +70,8 @@ Public Class MessageBoxes
 
     Public ReadOnly Texts As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
+    ''' <summary>What is typed into an InputBox, which under Mono is a plain Form with a TextBox.</summary>
+    Public Reply As String = ""
     Private WithEvents Ticker As New System.Windows.Forms.Timer With {.Interval = 30, .Enabled = True}
 
     Private Sub Ticker_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Ticker.Tick
@@ -77,6 +79,9 @@ Public Class MessageBoxes
             If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
                 Texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                 box.DialogResult = Answer
+            ElseIf box.GetType() Is GetType(Form) AndAlso box.Visible Then
+                box.Controls.OfType(Of TextBox)().Single().Text = Reply
+                box.AcceptButton.PerformClick()
             End If
         Next
     End Sub
