@@ -118,9 +118,7 @@ Namespace TwitterVB2
         Public Function AddFavorite(ByVal id As Int64) As TwitterStatus
             Return Perform(Function(store, account)
                                Dim status As XElement = FindStatus(store, id)
-                               Dim marked As List(Of String) = IdList(account.@favorites)
-                               If Not marked.Contains(status.@id) Then marked.Add(status.@id)
-                               account.@favorites = String.Join(" ", marked)
+                               AddToIdList(account, "favorites", status.@id)
                                Return ToStatus(store, status)
                            End Function)
         End Function
@@ -176,9 +174,7 @@ Namespace TwitterVB2
         Public Function Follow(ByVal id As Int64) As TwitterUser
             Return Perform(Function(store, account)
                                Dim followed As XElement = FindAccount(store, id.ToString())
-                               Dim follows As List(Of String) = IdList(account.@follows)
-                               If Not follows.Contains(followed.@id) Then follows.Add(followed.@id)
-                               account.@follows = String.Join(" ", follows)
+                               AddToIdList(account, "follows", followed.@id)
                                Return ToUser(store, followed)
                            End Function)
         End Function
@@ -231,6 +227,12 @@ Namespace TwitterVB2
         Private Shared Function IdList(ByVal ids As String) As List(Of String)
             Return If(ids, "").Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries).ToList()
         End Function
+
+        Private Shared Sub AddToIdList(ByVal account As XElement, ByVal attribute As String, ByVal id As String)
+            Dim ids As List(Of String) = IdList(account.Attribute(attribute)?.Value)
+            If Not ids.Contains(id) Then ids.Add(id)
+            account.SetAttributeValue(attribute, String.Join(" ", ids))
+        End Sub
 
         Private Shared Function NextId(ByVal elements As IEnumerable(Of XElement)) As Int64
             Return elements.Select(Function(e) CLng(e.@id)).DefaultIfEmpty(0).Max() + 1
