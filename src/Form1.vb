@@ -318,12 +318,19 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Looks up the picture of the author chosen in ComboBox1 off the UI thread. The name is read on the
-    ''' UI thread, and the controls are set in RunWorkerCompleted.
+    ''' Run by the workers off the UI thread: reads the name in the combo box on the UI thread and looks up
+    ''' that account's picture. It returns the name and the picture's address.
+    ''' </summary>
+    Private Function LookUpPicture(ByVal box As ComboBox) As String()
+        Dim name As String = Invoke(Function() box.Text)
+        Return {name, tw.ShowUser(name).ProfileImageUrl}
+    End Function
+
+    ''' <summary>
+    ''' Looks up the picture of the author chosen in ComboBox1; the controls are set in RunWorkerCompleted.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim name As String = Invoke(Function() ComboBox1.Text)
-        e.Result = {name, tw.ShowUser(name).ProfileImageUrl}
+        e.Result = LookUpPicture(ComboBox1)
     End Sub
 
     ''' <summary>
@@ -341,8 +348,7 @@ Partial Public Class Form1
     ''' The same for the sender chosen in ComboBox2 in the messages view: PictureBox3 and TextBox5.
     ''' </summary>
     Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        Dim name As String = Invoke(Function() ComboBox2.Text)
-        e.Result = {name, tw.ShowUser(name).ProfileImageUrl}
+        e.Result = LookUpPicture(ComboBox2)
     End Sub
 
     Private Sub BackgroundWorker2_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker2.RunWorkerCompleted

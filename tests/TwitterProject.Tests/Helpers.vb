@@ -162,6 +162,16 @@ Public Class TestStore
         Return Program.Forms.Form1
     End Function
 
+    ''' <summary>On the UI thread, makes a store (the standard one unless given), signs in and runs the body.</summary>
+    Public Shared Sub SignedIn(ByVal account As String, ByVal pin As String, ByVal body As Action(Of Global.TwitterProject.Form1, MessageBoxes, TestStore), Optional ByVal data As XElement = Nothing)
+        Ui.Run(Sub()
+                   Dim store As New TestStore(If(data, Standard()))
+                   Using boxes As New MessageBoxes()
+                       body(SignIn(account, pin, boxes), boxes, store)
+                   End Using
+               End Sub)
+    End Sub
+
     ''' <summary>Disposes the main window and signs in again with the name already in Form2.</summary>
     Public Shared Sub SignInAgain()
         Program.Forms.Form1 = Nothing

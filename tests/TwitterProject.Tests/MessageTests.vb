@@ -3,14 +3,10 @@ Imports System.Xml.Linq
 ''' <summary>alice's inbox in the standard store: message 1 from bob and 2 from carol; bob is her one follower.</summary>
 Public Class MessageTests
     Private Shared Sub InMessages(ByVal body As Action(Of Global.TwitterProject.Form1, MessageBoxes, TestStore), Optional ByVal data As XElement = Nothing)
-        Ui.Run(Sub()
-                   Dim store As New TestStore(If(data, TestStore.Standard()))
-                   Using boxes As New MessageBoxes()
-                       Dim main = TestStore.SignIn("alice", "1111", boxes)
-                       main.MessagesToolStripMenuItem.PerformClick()
-                       body(main, boxes, store)
-                   End Using
-               End Sub)
+        TestStore.SignedIn("alice", "1111", Sub(main, boxes, store)
+                                                main.MessagesToolStripMenuItem.PerformClick()
+                                                body(main, boxes, store)
+                                            End Sub, data)
     End Sub
 
     <Fact>

@@ -3,12 +3,7 @@ Imports System.Xml.Linq
 ''' <summary>alice's timeline in the standard store: her post 1 and bob's posts 2 and 4; carol's 3 is her favourite.</summary>
 Public Class TimelineTests
     Private Shared Sub WithAlice(ByVal body As Action(Of Global.TwitterProject.Form1, MessageBoxes, TestStore), Optional ByVal data As XElement = Nothing)
-        Ui.Run(Sub()
-                   Dim store As New TestStore(If(data, TestStore.Standard()))
-                   Using boxes As New MessageBoxes()
-                       body(TestStore.SignIn("alice", "1111", boxes), boxes, store)
-                   End Using
-               End Sub)
+        TestStore.SignedIn("alice", "1111", body, data)
     End Sub
 
     Private Shared Function StatusesBy(ByVal store As TestStore, ByVal author As String) As IEnumerable(Of XElement)

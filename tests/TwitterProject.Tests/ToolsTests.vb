@@ -21,18 +21,13 @@ Public Module Child
 End Module
 
 Public Class ToolsTests
-    Private Shared Sub WithBob(ByVal body As Action(Of Global.TwitterProject.Form1, MessageBoxes))
-        Ui.Run(Sub()
-                   Dim store As New TestStore(TestStore.Standard())
-                   Using boxes As New MessageBoxes()
-                       body(TestStore.SignIn("bob", "2222", boxes), boxes)
-                   End Using
-               End Sub)
+    Private Shared Sub WithBob(ByVal body As Action(Of Global.TwitterProject.Form1, MessageBoxes, TestStore))
+        TestStore.SignedIn("bob", "2222", body)
     End Sub
 
     <Fact>
     Public Sub FollowersAndFollowingOpenFromMenuAndTray()
-        WithBob(Sub(main, boxes)
+        WithBob(Sub(main, boxes, store)
                     For Each pair In {({main.FollowersToolStripMenuItem, main.FollowingToolStripMenuItem}), ({main.FollowersToolStripMenuItem1, main.FollowingToolStripMenuItem1})}
                         pair(0).PerformClick()
                         Assert.Equal({"alice"}, Program.Forms.Form4.ListBox1.Items.Cast(Of String)())
@@ -46,7 +41,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub CopyPasteAndSelectAllWorkOnTheirOwnBoxes()
-        WithBob(Sub(main, boxes)
+        WithBob(Sub(main, boxes, store)
                     Pick(main.ListView1, "4")
                     main.Textbox1.Select(0, 3)
                     main.CopyToolStripMenuItem.PerformClick()
@@ -67,7 +62,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub ClosingAndHideGoToTheTrayAndShowOrDoubleClickComeBack()
-        WithBob(Sub(main, boxes)
+        WithBob(Sub(main, boxes, store)
                     main.Close()
                     Assert.True(Not main.Visible And main.NotifyIcon1.Visible)
                     main.ToolStripMenuItem4.PerformClick()
@@ -88,7 +83,7 @@ Public Class ToolsTests
         Dim shortener As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Shortener.exe") & """ " & prefix) With {.UseShellExecute = False})
         Try
             Assert.True(WaitFor(Function() Record.Exception(Sub() Call New WebClient().DownloadString(prefix & "?url=x")) Is Nothing))
-            WithBob(Sub(main, boxes)
+            WithBob(Sub(main, boxes, store)
                         ProgramSettings.Default("ShortenerUrl") = prefix & "?url="
                         main.TextBox2.Text = "read  now"
                         main.TextBox2.SelectionStart = 5
