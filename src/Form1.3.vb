@@ -10,12 +10,12 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Logout deletes both token files named after the account in Form2.TextBox3, so that box must
-    ''' still hold the name the files were saved under. DeleteFile sits outside any Try, and End
-    ''' stops the process at once without the usual form-closing events.
+    ''' still hold the name the files were saved under. File.Delete passes over a file that is
+    ''' already gone, and End stops the process at once without the usual form-closing events.
     ''' </summary>
     Private Sub LogoutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoutToolStripMenuItem.Click
-        My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath + "\" + Form2.TextBox3.Text + "_OAuthtkST.dat")
-        My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath + "\" + Form2.TextBox3.Text + "_OAuthtk.dat")
+        File.Delete(My.Application.Info.DirectoryPath + "\" + Form2.TextBox3.Text + "_OAuthtkST.dat")
+        File.Delete(My.Application.Info.DirectoryPath + "\" + Form2.TextBox3.Text + "_OAuthtk.dat")
         End
 
     End Sub

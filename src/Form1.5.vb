@@ -66,8 +66,8 @@ Partial Public Class Form1
     ''' directory, Form2.TextBox3's text, "_" and the suffix.
     ''' </summary>
     Private Sub LogoutToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoutToolStripMenuItem1.Click
-        My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath & "\" & Form2.TextBox3.Text & "_" & "OAuthtkST.dat")
-        My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath & "\" & Form2.TextBox3.Text & "_" & "OAuthtk.dat")
+        File.Delete(My.Application.Info.DirectoryPath & "\" & Form2.TextBox3.Text & "_" & "OAuthtkST.dat")
+        File.Delete(My.Application.Info.DirectoryPath & "\" & Form2.TextBox3.Text & "_" & "OAuthtk.dat")
         NotifyIcon1.Visible = False
         End
     End Sub

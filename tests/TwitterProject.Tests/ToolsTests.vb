@@ -7,13 +7,15 @@ Imports ProgramSettings = TwitterProject.My.MySettings
 
 ''' <summary>
 ''' Run as a child process by the log-out and exit tests, since the program's End ends the process it
-''' runs in: signs in as args(0) and clicks the main window's menu item named args(1). Exit code 0 is End's.
+''' runs in: signs in as args(0), deletes the token file named by the suffix args(2) where given, and clicks
+''' the main window's menu item named args(1). Exit code 0 is End's.
 ''' </summary>
 Public Module Child
     Public Function Main(ByVal args As String()) As Integer
         Program.Forms.Form2.Show()
         Program.Forms.Form2.TextBox3.Text = args(0)
         Program.Forms.Form2.Button1.PerformClick()
+        If args.Length > 2 Then File.Delete(TestStore.ProgramFile(args(0), args(2)))
         Dim item = GetType(Global.TwitterProject.Form1).GetProperty(args(1), BindingFlags.NonPublic Or BindingFlags.Instance)
         CType(item.GetValue(Program.Forms.Form1), ToolStripMenuItem).PerformClick()
         Return 3
@@ -109,14 +111,14 @@ Public Class ToolsTests
     End Sub
 
     ''' <summary>Runs Child on an account that has signed in before, and says how the process ended.</summary>
-    Private Shared Function ClickInChild(ByVal item As String) As Integer
+    Private Shared Function ClickInChild(ByVal item As String, Optional ByVal missing As String = "") As Integer
         Dim store As New TestStore(TestStore.Standard())
         Ui.Run(Sub()
                    Using boxes As New MessageBoxes()
                        TestStore.SignIn("carol", "3333", boxes)
                    End Using
                End Sub)
-        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TwitterProject.Tests.exe") & """ carol " & item) With {.UseShellExecute = False})
+        Dim child As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TwitterProject.Tests.exe") & """ carol " & item & " " & missing) With {.UseShellExecute = False})
         If Not child.WaitForExit(60000) Then child.Kill()
         Return child.ExitCode
     End Function
@@ -124,8 +126,10 @@ Public Class ToolsTests
     <Theory>
     <InlineData("LogoutToolStripMenuItem")>
     <InlineData("LogoutToolStripMenuItem1")>
-    Public Sub LogOutDeletesTheTokenFilesAndEnds(ByVal item As String)
-        Assert.Equal(0, ClickInChild(item))
+    <InlineData("LogoutToolStripMenuItem", "_OAuthtkST.dat")>
+    <InlineData("LogoutToolStripMenuItem1", "_OAuthtkST.dat")>
+    Public Sub LogOutDeletesTheTokenFilesAndEnds(ByVal item As String, Optional ByVal missing As String = "")
+        Assert.Equal(0, ClickInChild(item, missing))
         Assert.False(File.Exists(TestStore.ProgramFile("carol", "_OAuthtk.dat")) Or File.Exists(TestStore.ProgramFile("carol", "_OAuthtkST.dat")))
         Ui.Run(Sub()
                    Program.Forms.Form2.Show()
