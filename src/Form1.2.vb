@@ -14,7 +14,7 @@ Partial Public Class Form1
             ' the application folder it throws and the Catch below deletes the file and downloads
             ' it again.
             My.Computer.Network.DownloadFile(tw.AccountInformation.ProfileBackgroundImageUrl, My.Application.Info.DirectoryPath + "\profilepic.png")
-            Me.BackgroundImage = Image.FromFile(My.Application.Info.DirectoryPath + "\profilepic.png")
+            Me.BackgroundImage = Image.FromStream(New MemoryStream(My.Computer.FileSystem.ReadAllBytes(My.Application.Info.DirectoryPath + "\profilepic.png")))
             TextBox9.Text = tw.AccountInformation.ProfileBackgroundColor
             TextBox10.Text = tw.AccountInformation.ProfileLinkColor
             ' The match is an exact, case-sensitive test on six hex digits with no '#'. A listed
@@ -151,7 +151,7 @@ Partial Public Class Form1
             ' block goes to the caller of bgpic.
             My.Computer.FileSystem.DeleteFile(My.Application.Info.DirectoryPath + "\profilepic.png")
             My.Computer.Network.DownloadFile(tw.AccountInformation.ProfileBackgroundImageUrl, My.Application.Info.DirectoryPath + "\profilepic.png")
-            Me.BackgroundImage = Image.FromFile(My.Application.Info.DirectoryPath + "\profilepic.png")
+            Me.BackgroundImage = Image.FromStream(New MemoryStream(My.Computer.FileSystem.ReadAllBytes(My.Application.Info.DirectoryPath + "\profilepic.png")))
             TextBox9.Text = tw.AccountInformation.ProfileBackgroundColor
             TextBox10.Text = tw.AccountInformation.ProfileLinkColor
             ' This table must stay the same as the one in the Try block, or the link colour will
