@@ -293,6 +293,7 @@ Partial Public Class Form1
     ''' elsewhere take effect on this click.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim deleted As Boolean = False
         Try
             Dim sr1 As New StreamReader(Application.StartupPath & "\" & Form2.TextBox3.Text & "_OAuthtk.dat")
             My.Settings.m_strToken = sr1.ReadLine()
@@ -309,6 +310,7 @@ Partial Public Class Form1
             ' TextBox6 holds the ID from the selected row. If it is empty or not a number, CLng
             ' throws and the Catch shows "Unable to delete tweet."
             tw.DeleteUpdate(CLng(TextBox6.Text))
+            deleted = True
             MsgBox("Tweet deleted.")
             ListView1.Items.Clear()
             ListView1.Items.Clear()
@@ -328,7 +330,7 @@ Partial Public Class Form1
             Next
             ToolStripStatusLabel6.Text = tw.AccountInformation.StatusesCount
         Catch eg As Exception
-            MsgBox("Unable to delete tweet.")
+            MsgBox(If(deleted, "Unable to refresh.", "Unable to delete tweet."))
         End Try
 
     End Sub
@@ -459,8 +461,7 @@ Partial Public Class Form1
             Button8.Visible = False
             Button7.Visible = False
             ' The tokens are read only after the view has switched. If a token file is missing,
-            ' the empty Catch leaves the messages view showing the rows ListView2 had before, with
-            ' no message to the user.
+            ' the messages view keeps the rows ListView2 had before, and the Catch says so.
             Dim sr1 As New StreamReader(Application.StartupPath & "\" & Form2.TextBox3.Text & "_OAuthtk.dat")
             My.Settings.m_strToken = sr1.ReadLine()
             My.Settings.Save()
@@ -496,6 +497,7 @@ Partial Public Class Form1
                 ComboBox3.Items.Add(usr.ScreenName)
             Next
         Catch es As Exception
+            MsgBox("Unable to load the list.")
 
         End Try
 
@@ -587,7 +589,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch es As Exception
-
+            MsgBox("Unable to load the list.")
         End Try
     End Sub
     ''' <summary>

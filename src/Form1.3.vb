@@ -50,7 +50,7 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Direct messages load first and followers second. A failure while reading messages leaves the
-    ''' list partly filled and the recipient combo empty.
+    ''' list partly filled and the recipient combo as it was, and shows a message.
     ''' </summary>
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Try
@@ -76,7 +76,7 @@ Partial Public Class Form1
             Next
 
         Catch ex As Exception
-
+            MsgBox("Unable to refresh.")
         End Try
     End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class Form1
             Textbox1.Text = ""
             TextBox2.Select()
             ' The tokens are read after the view has switched, so a token failure leaves the
-            ' favourites layout showing an empty list with no message.
+            ' favourites layout showing an empty list, and the Catch says so.
             Dim tkFILESTREAMin As StreamReader = New StreamReader(Application.StartupPath + "\" + Form2.TextBox3.Text + "_OAuthtk.dat")
             My.Settings.m_strToken = tkFILESTREAMin.ReadLine
             My.Settings.Save()
@@ -253,12 +253,13 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
+            MsgBox("Unable to load the list.")
         End Try
 
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-
+        Dim removed As Boolean = False
         Try
             Dim tkFILESTREAMin As StreamReader = New StreamReader(Application.StartupPath + "\" + Form2.TextBox3.Text + "_OAuthtk.dat")
             My.Settings.m_strToken = tkFILESTREAMin.ReadLine
@@ -272,8 +273,9 @@ Partial Public Class Form1
 
             tw.AuthenticateWith(consumer, consumersecret, My.Settings.m_strToken, My.Settings.m_strTokenSecret)
             tw.DeleteFavorite(CLng(TextBox6.Text))
+            removed = True
             ' The success box shows before the reload, so a failure while re-fetching favourites
-            ' still ends in the removal-failed message even though the favourite is gone.
+            ' ends in the refresh-failed message, not the removal-failed one.
             MsgBox("Tweet removed from favorites")
             ListView1.Items.Clear()
             ListView1.Items.Clear()
@@ -289,7 +291,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
-            MsgBox("Unable to remove tweet from favorites")
+            MsgBox(If(removed, "Unable to refresh.", "Unable to remove tweet from favorites"))
         End Try
 
     End Sub
@@ -377,7 +379,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
-
+            MsgBox("Unable to load the list.")
         End Try
 
     End Sub
@@ -463,7 +465,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
-
+            MsgBox("Unable to load the list.")
         End Try
 
     End Sub
@@ -473,7 +475,7 @@ Partial Public Class Form1
     ''' row disappears.
     ''' </summary>
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
-
+        Dim deleted As Boolean = False
         Try
 
             Dim tkFILESTREAMin As StreamReader = New StreamReader(Application.StartupPath + "\" + Form2.TextBox3.Text + "_OAuthtk.dat")
@@ -487,6 +489,7 @@ Partial Public Class Form1
             tksecretFILESTREAMin.Close()
             tw.AuthenticateWith(consumer, consumersecret, My.Settings.m_strToken, My.Settings.m_strTokenSecret)
             tw.DeleteUpdate(CLng(TextBox6.Text))
+            deleted = True
             ' Decrements the counter only after DeleteUpdate has succeeded, because a throw skips
             ' this line. Val reads leading digits and gives 0 for non-numeric text, so "12"
             ' becomes 11 and "" becomes -1.
@@ -506,7 +509,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
-            MsgBox("Error while removing retweet.")
+            MsgBox(If(deleted, "Unable to refresh.", "Error while removing retweet."))
         End Try
 
     End Sub
@@ -543,6 +546,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
+            MsgBox("Unable to refresh.")
         End Try
 
     End Sub
@@ -582,6 +586,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
+            MsgBox("Unable to refresh.")
         End Try
     End Sub
 End Class

@@ -31,7 +31,7 @@ Partial Public Class Form1
                 ' every request that follows.
                 tw.AuthenticateWith(consumer, consumersecret, My.Settings.m_strToken, My.Settings.m_strTokenSecret)
                 ' The list is emptied before the fetch, so a failed fetch leaves it empty, and the
-                ' empty Catch shows no message.
+                ' Catch says so.
                 ListView1.Items.Clear()
                 ListView1.Items.Clear()
                 ListView1.Items.Clear()
@@ -208,6 +208,7 @@ Partial Public Class Form1
                 Next
             End If
         Catch ex As Exception
+            MsgBox("Unable to load more.")
         End Try
     End Sub
 
@@ -216,6 +217,7 @@ Partial Public Class Form1
     ''' count. The larger count in TextBox7 is not applied here.
     ''' </summary>
     Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
+        Dim deleted As Boolean = False
         Try
             Dim MySReader1 As New StreamReader(Application.StartupPath & "\" & Form2.TextBox3.Text & "_OAuthtk.dat")
             My.Settings.m_strToken = MySReader1.ReadLine()
@@ -229,8 +231,9 @@ Partial Public Class Form1
             tw.AuthenticateWith(consumer, consumersecret, My.Settings.m_strToken, My.Settings.m_strTokenSecret)
 
             tw.DeleteDirectMessage(TextBox6.Text)
-            ' The confirmation is shown before the reload, so a failing reload still reaches the
-            ' Catch message below.
+            deleted = True
+            ' The confirmation is shown before the reload, so a failing reload ends in the
+            ' refresh-failed message below.
             MsgBox("Message deleted.")
 
             ListView2.Items.Clear()
@@ -247,7 +250,7 @@ Partial Public Class Form1
                 ListView2.EndUpdate()
             Next
         Catch ex As Exception
-            MsgBox("Unable to delete message.")
+            MsgBox(If(deleted, "Unable to refresh.", "Unable to delete message."))
         End Try
     End Sub
 
@@ -368,6 +371,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
         Catch ex As Exception
+            MsgBox("Unable to refresh.")
 
         End Try
     End Sub
@@ -384,6 +388,7 @@ Partial Public Class Form1
     ''' Sends TextBox2 as a reply to the post whose ID is in TextBox6.
     ''' </summary>
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
+        Dim sent As Boolean = False
         Try
             Dim MySReader As New StreamReader(Application.StartupPath & "\" & Form2.TextBox3.Text & "_OAuthtk.dat")
             My.Settings.m_strToken = MySReader.ReadLine()
@@ -397,9 +402,10 @@ Partial Public Class Form1
             tw.AuthenticateWith(consumer, consumersecret, My.Settings.m_strToken, My.Settings.m_strTokenSecret)
 
             tw.ReplyToUpdate(TextBox2.Text, TextBox6.Text)
+            sent = True
             MsgBox("Reply was sent successfully.")
-            ' Button15 is hidden only after a successful send. The Catch shows it again so the
-            ' user can retry.
+            ' Button15 is hidden only after a successful send. The Catch shows it again, unless
+            ' the reply was sent, so the user can retry.
             Button15.Visible = False
 
             ListView1.Items.Clear()
@@ -419,8 +425,8 @@ Partial Public Class Form1
             ' increments.
             ToolStripStatusLabel6.Text = tw.AccountInformation().StatusesCount
         Catch ex As Exception
-            MsgBox("Unable to reply. Try again.")
-            Button15.Visible = True
+            MsgBox(If(sent, "Unable to refresh.", "Unable to reply. Try again."))
+            Button15.Visible = Not sent
         End Try
     End Sub
 

@@ -74,6 +74,7 @@ Partial Public Class Form1
     ''' timeline view, then reloads the timeline and the post count.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        Dim posted As Boolean = False
         Try
             Button2.Visible = True
             TextBox7.Text = "20"
@@ -134,6 +135,7 @@ Partial Public Class Form1
             End If
             ' Posting comes before the reload so the new status can appear in the refreshed list.
             tw.Update(TextBox2.Text)
+            posted = True
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
@@ -153,7 +155,8 @@ Partial Public Class Form1
             ToolStripStatusLabel6.Text = tw.AccountInformation().StatusesCount
             MsgBox("Tweeted successfully.")
         Catch ex As Exception
-            MsgBox("Unable to tweet.")
+            ' A failure after the post was sent is only a failed reload.
+            MsgBox(If(posted, "Tweeted successfully, but unable to refresh.", "Unable to tweet."))
         End Try
     End Sub
 
