@@ -318,13 +318,13 @@ Partial Public Class Form1
             ' Each row holds four columns in this order: screen name, text, local time and ID.
             ' ListView1_SelectedIndexChanged reads sub-items 0, 1 and 3 by position, so this order
             ' must not change.
-            For Each stst As TwitterVB2.TwitterStatus In tw.HomeTimeline
+            For Each status As TwitterVB2.TwitterStatus In tw.HomeTimeline
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem
-                item = ListView1.Items.Add(stst.User.ScreenName.ToString)
-                item.SubItems.Add(stst.Text.ToString)
-                item.SubItems.Add(stst.CreatedAtLocalTime.ToString)
-                item.SubItems.Add(stst.ID.ToString)
+                item = ListView1.Items.Add(status.User.ScreenName.ToString)
+                item.SubItems.Add(status.Text.ToString)
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString)
+                item.SubItems.Add(status.ID.ToString)
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -478,13 +478,13 @@ Partial Public Class Form1
             ListView2.Items.Clear()
             ' Message rows use the same four-column layout as the timeline, with the sender in
             ' place of the author.
-            For Each stst As TwitterVB2.TwitterDirectMessage In tw.DirectMessages()
+            For Each message As TwitterVB2.TwitterDirectMessage In tw.DirectMessages()
                 ListView2.BeginUpdate()
                 Dim item As New ListViewItem
-                item = ListView2.Items.Add(stst.SenderScreenName.ToString)
-                item.SubItems.Add(stst.Text.ToString)
-                item.SubItems.Add(stst.CreatedAtLocalTime.ToString)
-                item.SubItems.Add(stst.ID.ToString)
+                item = ListView2.Items.Add(message.SenderScreenName.ToString)
+                item.SubItems.Add(message.Text.ToString)
+                item.SubItems.Add(message.CreatedAtLocalTime.ToString)
+                item.SubItems.Add(message.ID.ToString)
                 ListView2.Refresh()
                 ListView2.EndUpdate()
             Next
@@ -578,13 +578,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each stst As TwitterVB2.TwitterStatus In tw.HomeTimeline
+            For Each status As TwitterVB2.TwitterStatus In tw.HomeTimeline
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem
-                item = ListView1.Items.Add(stst.User.ScreenName.ToString)
-                item.SubItems.Add(stst.Text.ToString)
-                item.SubItems.Add(stst.CreatedAtLocalTime.ToString)
-                item.SubItems.Add(stst.ID.ToString)
+                item = ListView1.Items.Add(status.User.ScreenName.ToString)
+                item.SubItems.Add(status.Text.ToString)
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString)
+                item.SubItems.Add(status.ID.ToString)
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next

@@ -242,13 +242,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ' Each row keeps the ID in sub-item 3 for Button7, Button8 and Button9 to parse.
-            For Each message In tw.Favorites
+            For Each status In tw.Favorites
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -280,13 +280,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each message In tw.Favorites
+            For Each status In tw.Favorites
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -368,13 +368,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ' Only statuses listed here are your own retweets, and these are the only rows Button9
             ' is meant to delete.
-            For Each message In tw.RetweetedByMe
+            For Each status In tw.RetweetedByMe
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -454,13 +454,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each message In tw.RetweetedToMe
+            For Each status In tw.RetweetedToMe
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -498,13 +498,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each message In tw.RetweetedByMe
+            For Each status In tw.RetweetedByMe
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -535,13 +535,13 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each message In tw.RetweetedByMe
+            For Each status In tw.RetweetedByMe
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
@@ -574,14 +574,14 @@ Partial Public Class Form1
             ListView1.Items.Clear()
             ListView1.Items.Clear()
             ListView1.Items.Clear()
-            For Each message In tw.RetweetedToMe
+            For Each status In tw.RetweetedToMe
 
                 ListView1.BeginUpdate()
                 Dim item As New ListViewItem()
-                item = ListView1.Items.Add(message.User.ScreenName.ToString())
-                item.SubItems.Add(message.Text.ToString())
-                item.SubItems.Add(message.CreatedAtLocalTime.ToString())
-                item.SubItems.Add(message.ID.ToString())
+                item = ListView1.Items.Add(status.User.ScreenName.ToString())
+                item.SubItems.Add(status.Text.ToString())
+                item.SubItems.Add(status.CreatedAtLocalTime.ToString())
+                item.SubItems.Add(status.ID.ToString())
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next

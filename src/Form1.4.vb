@@ -38,9 +38,9 @@ Partial Public Class Form1
                 ' TextBox7 holds the running count. Val of empty text is 0, so the first click
                 ' asks for 20, the next for 40, and so on.
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW9 As New TwitterParameters()
-                TW9.Add(TwitterParameterNames.Count, TextBox7.Text)
-                For Each Tweets As TwitterStatus In tw.HomeTimeline(TW9)
+                Dim parameters As New TwitterParameters()
+                parameters.Add(TwitterParameterNames.Count, TextBox7.Text)
+                For Each Tweets As TwitterStatus In tw.HomeTimeline(parameters)
                     ListView1.BeginUpdate()
                     Dim item As New ListViewItem()
                     ' Columns are screen name, text, local creation time, then ID. Every fill loop
@@ -69,10 +69,10 @@ Partial Public Class Form1
                 ListView1.Items.Clear()
 
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW9 As New TwitterParameters()
-                TW9.Add(TwitterParameterNames.Count, TextBox7.Text)
+                Dim parameters As New TwitterParameters()
+                parameters.Add(TwitterParameterNames.Count, TextBox7.Text)
                 ' Same reload as the timeline branch, but for posts the user retweeted.
-                For Each Tweets As TwitterStatus In tw.RetweetedByMe(TW9)
+                For Each Tweets As TwitterStatus In tw.RetweetedByMe(parameters)
                     ListView1.BeginUpdate()
                     Dim item As New ListViewItem()
                     item = ListView1.Items.Add(Tweets.User.ScreenName.ToString)
@@ -99,10 +99,10 @@ Partial Public Class Form1
                 ListView1.Items.Clear()
 
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW9 As New TwitterParameters()
-                TW9.Add(TwitterParameterNames.Count, TextBox7.Text)
+                Dim parameters As New TwitterParameters()
+                parameters.Add(TwitterParameterNames.Count, TextBox7.Text)
                 ' Same reload as the timeline branch, but for retweets by others.
-                For Each Tweets As TwitterStatus In tw.RetweetedToMe(TW9)
+                For Each Tweets As TwitterStatus In tw.RetweetedToMe(parameters)
                     ListView1.BeginUpdate()
                     Dim item As New ListViewItem()
                     item = ListView1.Items.Add(Tweets.User.ScreenName.ToString)
@@ -129,10 +129,10 @@ Partial Public Class Form1
                 ListView1.Items.Clear()
 
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW9 As New TwitterParameters()
-                TW9.Add(TwitterParameterNames.Count, TextBox7.Text)
+                Dim parameters As New TwitterParameters()
+                parameters.Add(TwitterParameterNames.Count, TextBox7.Text)
                 ' Same reload as the timeline branch, but for the user's favorites.
-                For Each Tweets As TwitterStatus In tw.Favorites(TW9)
+                For Each Tweets As TwitterStatus In tw.Favorites(parameters)
                     ListView1.BeginUpdate()
                     Dim item As New ListViewItem()
                     item = ListView1.Items.Add(Tweets.User.ScreenName.ToString)
@@ -161,10 +161,10 @@ Partial Public Class Form1
                 ListView2.Items.Clear()
 
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW9 As New TwitterParameters()
-                TW9.Add(TwitterParameterNames.Count, TextBox7.Text)
+                Dim parameters As New TwitterParameters()
+                parameters.Add(TwitterParameterNames.Count, TextBox7.Text)
 
-                For Each Messagez As TwitterDirectMessage In tw.DirectMessages(TW9)
+                For Each Messagez As TwitterDirectMessage In tw.DirectMessages(parameters)
                     ListView2.BeginUpdate()
                     Dim item As New ListViewItem()
                     item = ListView2.Items.Add(Messagez.SenderScreenName.ToString)
@@ -191,12 +191,12 @@ Partial Public Class Form1
                 ListView1.Items.Clear()
 
                 TextBox7.Text = 20 + Val(TextBox7.Text)
-                Dim TW10 As New TwitterSearchParameters()
-                TW10.Add(TwitterSearchParameterNames.Query, TextBox11.Text)
+                Dim request As New TwitterSearchParameters()
+                request.Add(TwitterSearchParameterNames.Query, TextBox11.Text)
                 ' Search takes the count as results per page, not as Count, and reads the query
                 ' from TextBox11.
-                TW10.Add(TwitterSearchParameterNames.ResultsPerPage, TextBox7.Text)
-                For Each SResult As TwitterSearchResult In tw.Search(TW10)
+                request.Add(TwitterSearchParameterNames.ResultsPerPage, TextBox7.Text)
+                For Each SResult As TwitterSearchResult In tw.Search(request)
                     ListView1.BeginUpdate()
                     Dim item As New ListViewItem()
                     item = ListView1.Items.Add(SResult.AuthorName.ToString)
