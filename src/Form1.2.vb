@@ -329,7 +329,7 @@ Partial Public Class Form1
                 ListView1.EndUpdate()
             Next
             ToolStripStatusLabel6.Text = tw.AccountInformation.StatusesCount
-        Catch eg As Exception
+        Catch ex As Exception
             MsgBox(If(deleted, "Unable to refresh.", "Unable to delete tweet."))
         End Try
 
@@ -355,7 +355,7 @@ Partial Public Class Form1
                 BackgroundWorker1.RunWorkerAsync()
             End If
 
-        Catch eh As Exception
+        Catch ex As Exception
 
         End Try
 
@@ -383,7 +383,7 @@ Partial Public Class Form1
             ' 2, and an empty or non-numeric label gives 1.
             ToolStripStatusLabel6.Text = 1 + Val(ToolStripStatusLabel6.Text)
             MsgBox("Retweet successful")
-        Catch ep As Exception
+        Catch ex As Exception
             MsgBox("Retweet unsuccessful")
         End Try
 
@@ -396,7 +396,7 @@ Partial Public Class Form1
             ' text "hi", the result is Q@user1: hiQ.
             TextBox2.Text = Label2.Text & "@" & TextBox3.Text & ": " & Textbox1.Text & Label2.Text
 
-        Catch eys As Exception
+        Catch ex As Exception
 
         End Try
 
@@ -496,7 +496,7 @@ Partial Public Class Form1
             For Each usr As TwitterVB2.TwitterUser In tw.Followers
                 ComboBox3.Items.Add(usr.ScreenName)
             Next
-        Catch es As Exception
+        Catch ex As Exception
             MsgBox("Unable to load the list.")
 
         End Try
@@ -588,7 +588,7 @@ Partial Public Class Form1
                 ListView1.Refresh()
                 ListView1.EndUpdate()
             Next
-        Catch es As Exception
+        Catch ex As Exception
             MsgBox("Unable to load the list.")
         End Try
     End Sub
