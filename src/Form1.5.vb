@@ -26,7 +26,7 @@ Partial Public Class Form1
         End If
         ' Remaining characters are 140 minus the length. For example, 25 characters show 115 and
         ' 150 characters show -10, so the label can go negative.
-        ToolStripStatusLabel8.Text = -Val(TextBox2.Text.Length) + 140
+        ToolStripStatusLabel8.Text = -TextBox2.Text.Length + 140
     End Sub
     ''' <summary>
     ''' Only http and https links are opened, so other schemes in a clicked link are ignored.
